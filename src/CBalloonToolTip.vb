@@ -4,8 +4,7 @@
 ''' Show shows TipText under Title, with its icon and colours, at a point of that control after
 ''' DelayTime milliseconds and for VisibleTime milliseconds (0 keeps it until Destroy). Destroy
 ''' hides it, and does nothing for a tip never shown. BackColor and ForeColor are OLE colours,
-''' and 0 keeps the system colour. Unless PopupOnDemand is set, the tip also pops up when the mouse
-''' rests on the control.
+''' and 0 keeps the system colour.
 ''' </summary>
 Public Class CBalloonToolTip
     Public Enum ttIconType
@@ -40,10 +39,8 @@ Public Class CBalloonToolTip
         Tip.IsBalloon = (Style = ttStyleEnum.TTBalloon)
         Tip.ToolTipTitle = Title
         Tip.ToolTipIcon = CType(Icon, ToolTipIcon)
-        Tip.InitialDelay = CInt(DelayTime)
         If BackColor <> 0 Then Tip.BackColor = ColorTranslator.FromOle(BackColor)
         If ForeColor <> 0 Then Tip.ForeColor = ColorTranslator.FromOle(ForeColor)
-        If Not PopupOnDemand Then Tip.SetToolTip(TipControl, TipText)
     End Sub
 
     ''' <summary>

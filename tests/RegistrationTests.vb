@@ -63,8 +63,8 @@ Public Class RegistrationTests
     <Fact>
     Public Sub LicenceCheckRefuses()
         Assert.False(New ClsMain().CheckSettings("AAAAAA-AAAAAA-AAAAAA"))
-        WriteSettings("760500-111111-222222", "12345-12345")
-        Assert.False(New ClsMain().CheckSettings("AAAAAA-AAAAAA-AAAAAA"))
+        WriteSettings("760500-111111-222222", "12345-12345-12345", "AAAAAA")
+        Assert.False(New ClsMain().CheckSettings("AAAAAA"))
         WriteSettings("760500-111111-222222", "12345-12345-12345", "AAAAAA-AAAAAA-AAAAAA")
         Dim objMain As New ClsMain
         Assert.False(objMain.CheckSettings("BBBBBB-BBBBBB-BBBBBB"))
