@@ -14,16 +14,17 @@ Public Class frmCalculator
         frmCal.ShowInTaskbar = ShowInTaskbar
         frmCal.lbl_Value.Text = Value & " " & Operation
         If frmCal.ShowDialog() = DialogResult.OK Then
+            Dim dblValue As Double = Val(Value)
             Dim dblNumber As Double = Val(frmCal.txt_Number.Text)
             Select Case Operation
                 Case "+"
-                    Value = CStr(Val(Value) + dblNumber)
+                    Value = CStr(dblValue + dblNumber)
                 Case "-"
-                    Value = CStr(Val(Value) - dblNumber)
+                    Value = CStr(dblValue - dblNumber)
                 Case "*"
-                    Value = CStr(Val(Value) * dblNumber)
+                    Value = CStr(dblValue * dblNumber)
                 Case "/"
-                    Value = CStr(Val(Value) / dblNumber)
+                    Value = CStr(dblValue / dblNumber)
             End Select
         End If
         frmCal.Dispose()
