@@ -1,6 +1,7 @@
 /* Stand-in for the few Windows API functions the library declares from user32 and
  * kernel32.dll, which Linux and Mono do not have. The build compiles it into
- * libuser32.so and libkernel32.dll.so beside the library, where Mono looks for them. */
+ * libuser32.so beside the library, where Mono looks for user32; the library's config
+ * file maps kernel32.dll to it. */
 #include <string.h>
 #include <unistd.h>
 #include <X11/XKBlib.h>
