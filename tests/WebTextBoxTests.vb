@@ -28,6 +28,7 @@ Public Class WebTextBoxTests
     Private Declare Function XOpenDisplay Lib "libX11" (ByVal name As IntPtr) As IntPtr
     Private Declare Function XkbLockModifiers Lib "libX11" (ByVal display As IntPtr, ByVal device As UInteger, ByVal affect As UInteger, ByVal values As UInteger) As Boolean
     Private Declare Function XSync Lib "libX11" (ByVal display As IntPtr, ByVal discard As Boolean) As Integer
+    Private Declare Function XSetInputFocus Lib "libX11" (ByVal display As IntPtr, ByVal window As IntPtr, ByVal revertTo As Integer, ByVal time As IntPtr) As Integer
 
     Private Shared Sub SetCapsLock(ByVal value As Boolean)
         Const XkbUseCoreKbd As UInteger = &H100, LockMask As UInteger = 2
@@ -143,6 +144,56 @@ Public Class WebTextBoxTests
             Dim opened As Boolean = False
             WhileModal(Sub() opened = True, Sub() box.Down(Keys.Add))
             Assert.False(opened)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Shows frm modally, gives its window the X input focus that a window manager would give it,
+    ''' then runs each step in turn and returns the control that has the focus after each. Mono's
+    ''' Application.DoEvents does not pre-process keys, so Tab moves the focus only in a form's own
+    ''' message loop, and the keys that SendKeys sends go to the window with the X input focus.
+    ''' </summary>
+    Private Shared Function FocusAfterEach(ByVal frm As Form, ByVal ParamArray steps() As Action) As List(Of Control)
+        Dim focused As New List(Of Control)
+        Dim index As Integer = -1
+        Dim timer As New Timer With {.Interval = 200}
+        AddHandler timer.Tick, Sub()
+                                   If index < 0 Then
+                                       Dim display As IntPtr = XOpenDisplay(IntPtr.Zero)
+                                       XSetInputFocus(display, frm.Handle, 1, IntPtr.Zero)
+                                       XSync(display, False)
+                                   Else
+                                       focused.Add(frm.ActiveControl)
+                                   End If
+                                   index += 1
+                                   If index < steps.Length Then steps(index)() Else frm.Close()
+                               End Sub
+        timer.Start()
+        frm.ShowDialog()
+        timer.Dispose()
+        Return focused
+    End Function
+
+    <Fact>
+    Public Sub EnterBackspaceAndArrowsMoveTheFocusAtTheEdges()
+        Using first As New TextBox, box As New WebTextBox With {.Text = "abc"}, last As New TextBox, frm As New Form
+            frm.Controls.AddRange({first, box, last})
+            Dim typeAt = Function(start As Integer, length As Integer, keys As String) _
+                             Sub()
+                                 box.Focus()
+                                 box.Select(start, length)
+                                 SendKeys.Send(keys)
+                             End Sub
+            Dim focused As List(Of Control) = FocusAfterEach(frm,
+                typeAt(1, 0, "{ENTER}"), typeAt(0, 0, "{BS}"), typeAt(0, 3, "{BS}"),
+                typeAt(2, 0, "{BS}"), typeAt(1, 0, "{LEFT}"), typeAt(1, 0, "{RIGHT}"),
+                typeAt(0, 0, "{UP}"), typeAt(2, 0, "{DOWN}"), typeAt(2, 0, "{TAB}"),
+                Sub()
+                    box.DisableTab = True
+                    typeAt(2, 0, "{TAB}")()
+                End Sub)
+            Assert.Equal(New Control() {last, first, first, box, box, box, first, last, last, box}, focused)
+            Assert.Equal("ac", box.Text)
         End Using
     End Sub
 
