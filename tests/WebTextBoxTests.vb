@@ -30,11 +30,15 @@ Public Class WebTextBoxTests
     Private Declare Function XSync Lib "libX11" (ByVal display As IntPtr, ByVal discard As Boolean) As Integer
     Private Declare Function XSetInputFocus Lib "libX11" (ByVal display As IntPtr, ByVal window As IntPtr, ByVal revertTo As Integer, ByVal time As IntPtr) As Integer
 
+    ''' <summary>
+    ''' The tests' own connection to the X display that the forms are on.
+    ''' </summary>
+    Private Shared ReadOnly Display As IntPtr = XOpenDisplay(IntPtr.Zero)
+
     Private Shared Sub SetCapsLock(ByVal value As Boolean)
         Const XkbUseCoreKbd As UInteger = &H100, LockMask As UInteger = 2
-        Dim display As IntPtr = XOpenDisplay(IntPtr.Zero)
-        XkbLockModifiers(display, XkbUseCoreKbd, LockMask, If(value, LockMask, 0UI))
-        XSync(display, False)
+        XkbLockModifiers(Display, XkbUseCoreKbd, LockMask, If(value, LockMask, 0UI))
+        XSync(Display, False)
     End Sub
 
     <Fact>
@@ -159,9 +163,8 @@ Public Class WebTextBoxTests
         Dim timer As New Timer With {.Interval = 200}
         AddHandler timer.Tick, Sub()
                                    If index < 0 Then
-                                       Dim display As IntPtr = XOpenDisplay(IntPtr.Zero)
-                                       XSetInputFocus(display, frm.Handle, 1, IntPtr.Zero)
-                                       XSync(display, False)
+                                       XSetInputFocus(Display, frm.Handle, 1, IntPtr.Zero)
+                                       XSync(Display, False)
                                    Else
                                        focused.Add(frm.ActiveControl)
                                    End If
