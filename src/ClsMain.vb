@@ -142,6 +142,24 @@ Public Class ClsMain
 
                         Case 6
 
+                            If .Version.Minor = 0 Then
+
+                                OS_Version = "Windows Vista"
+
+                            ElseIf .Version.Minor = 1 Then
+
+                                OS_Version = "Windows 7"
+
+                            ElseIf .Version.Minor = 2 Then
+
+                                OS_Version = "Windows 8"
+
+                            Else
+
+                                OS_Version = "Unknown Windows Version"
+
+                            End If
+
                     End Select
 
 
@@ -310,11 +328,12 @@ Public Class ClsMain
     End Function
 
     ''' <summary>
-    ''' Opens a file with its default handler: doubled backslashes are collapsed, the path is
-    ''' shortened to 8.3 form, and ShellExecute runs with no verb and no owner window.
+    ''' Opens a file with its default handler: doubled backslashes after the first character are
+    ''' collapsed, so a network path keeps its leading pair, the path is shortened to 8.3 form, and
+    ''' ShellExecute runs with no verb and no owner window.
     ''' </summary>
     Private Sub OpenFile(ByVal FileName As String, ByRef AppForm As Windows.Forms.Form)
-        FileName = FileName.Replace("\\", "\")
+        FileName = Left(FileName, 1) & Mid(FileName, 2).Replace("\\", "\")
         FileName = GetShortPathName(FileName)
 
         ShellExecute(0, Nothing, FileName, Nothing, Nothing, SW_SHOWNORMAL)

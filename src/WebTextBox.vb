@@ -30,7 +30,7 @@ Public Class WebTextBox
     Private glb_ToolTip_Title As String = "Title"
     Private glb_ToolTip_TipText As String = "Sample Text"
     Private glb_ToolTip_PopupOnDemand As Boolean = True
-    Private glb_ToolTip_Centered As Boolean = True
+    Private glb_ToolTip_Centered As Boolean = False
     Private glb_ToolTip_ForeColor As Color = Color.Black
     Private glb_ToolTip_BackColor As Color = Color.LightYellow
     Private glb_ToolTip_DelayTime As Long = 1000
@@ -483,9 +483,11 @@ Public Class WebTextBox
                 If IsNumeric(e.KeyChar) Then
                     ' The value is tested as if the key were inserted at the caret, ignoring any
                     ' selected text. For example, with Max 100, text "10" and the caret at 2,
-                    ' typing "5" gives 105 and is rejected.
+                    ' typing "5" gives 105 and is rejected. Min is tested only when it is negative:
+                    ' a first digit is below a positive Min, and more digits can still reach it,
+                    ' while a negative value below Min only falls further as digits are added.
                     If Val(Text.Insert(SelectionStart, e.KeyChar)) > glb_Max_Double Then e.Handled = True
-                    If Val(Text.Insert(SelectionStart, e.KeyChar)) < glb_Min_Double Then e.Handled = True
+                    If glb_Min_Double < 0 And Val(Text.Insert(SelectionStart, e.KeyChar)) < glb_Min_Double Then e.Handled = True
 
 
                 End If
@@ -504,15 +506,15 @@ Public Class WebTextBox
                         e.Handled = True
                     End If
                 Else
-                    ' Once the fraction already has DecimalPlace digits, typing past the last
-                    ' DecimalPlace positions is refused. For example, with "12.34" and
-                    ' DecimalPlace 2, a key at caret 5 fails (5 > 3), but one at caret 2, before
-                    ' the point, is allowed. This branch also runs for "-".
+                    ' Once the fraction already has DecimalPlace digits, typing in the last
+                    ' DecimalPlace positions or after them is refused. For example, with "12.34"
+                    ' and DecimalPlace 2, a key at caret 3, just after the point, fails (3 >= 3),
+                    ' but one at caret 2, before the point, is allowed. This branch also runs for "-".
                     If InStr(1, Text, ".", CompareMethod.Text) > 0 Then
                         glb_X_Object = Split(Text, ".")
 
                         If Len(glb_X_Object(1)) >= glb_Decimal_Int16 Then
-                            If SelectionStart > Len(Text) - glb_Decimal_Int16 Then e.Handled = True
+                            If SelectionStart >= Len(Text) - glb_Decimal_Int16 Then e.Handled = True
                         End If
                     End If
 

@@ -49,9 +49,9 @@ Module mdl_Registration
                             Case 0
                                 str = "Windows Vista"
                             Case 1
-                                str = "Windows 2008"
-                            Case 2
                                 str = "Windows 7"
+                            Case 2
+                                str = "Windows 8"
                         End Select
                 End Select
             Case PlatformID.Win32S

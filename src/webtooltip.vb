@@ -2,17 +2,18 @@ Imports System.Windows.Forms
 ''' <summary>
 ''' Shows a balloon tooltip beside a control. Each ShowToolTip call builds a new ToolTip with the
 ''' given title and icon and with fading animation. It then shows the message 20 pixels right of and
-''' 60 above the control's origin for the given number of milliseconds, 2000 by default. The
-''' disposal pattern holds no resources and only records that Dispose ran, and the created tooltips
-''' are not kept.
+''' 60 above the control's origin for the given number of milliseconds, 2000 by default. Only the
+''' last tooltip is kept: the next call disposes it, and so does Dispose.
 ''' </summary>
 Public Class webtooltip
     Implements IDisposable
+    Private _tooltip As ToolTip
 
     Public Sub ShowToolTip(ByRef control As Control, _
                            ByVal _TipTitle As String, ByVal _Message As String, _
                            Optional ByVal _Duration As Int32 = 2000, Optional ByVal _TipIcon As ToolTipIcon = ToolTipIcon.Info)
-        Dim _tooltip As New ToolTip()
+        If _tooltip IsNot Nothing Then _tooltip.Dispose()
+        _tooltip = New ToolTip()
         _tooltip.IsBalloon = True
         _tooltip.ToolTipTitle = _TipTitle
         _tooltip.ToolTipIcon = _TipIcon
@@ -30,6 +31,7 @@ Public Class webtooltip
     Protected Overridable Sub Dispose(ByVal disposing As Boolean)
         If Not Me.disposedValue Then
             If disposing Then
+                If _tooltip IsNot Nothing Then _tooltip.Dispose()
             End If
         End If
         Me.disposedValue = True

@@ -91,6 +91,9 @@ Public Class WebTextBoxTests
             box.Text = "250"
             box.Max = 100
             Assert.Equal("100", box.Text)
+            box.Min = 10
+            box.Text = ""
+            Assert.True(box.Press("1"c))
         End Using
     End Sub
 
@@ -244,6 +247,8 @@ Public Class WebTextBoxTests
     <Fact>
     Public Sub BalloonTips()
         Using box As New WebTextBox With {.ToolTipTitle = "Hint", .ToolTipText = "Digits only"}, other As New TextBox, frm As Form = ShowForm(box, other)
+            ' The designer writes Centered only where it differs from its DefaultValue.
+            Assert.False(ComponentModel.TypeDescriptor.GetProperties(box)("Centered").ShouldSerializeValue(box))
             box.Focus()
             box.ShowTip(box.BaloonToolTip)
             Assert.Contains("Hint: Digits only", ShownTips())
@@ -258,8 +263,8 @@ Public Class WebTextBoxTests
             Assert.DoesNotContain("Hint: Digits only", ShownTips())
             Using tip As New webtooltip
                 tip.ShowToolTip(other, "Note", "Saved")
+                Assert.Contains("Note: Saved", ShownTips())
             End Using
-            Assert.Contains("Note: Saved", ShownTips())
         End Using
     End Sub
 End Class
