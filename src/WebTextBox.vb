@@ -53,10 +53,10 @@ Public Class WebTextBox
     ''' This holds the Split result of the text around the decimal point during KeyPress, and index
     ''' 1 is the fractional part.
     ''' </summary>
-    Dim glb_X_Object
+    Dim glb_DecimalParts_Object
     Dim WithEvents Ext_List_View As ListView
-    Dim glb_s_String As String = ""
-    Dim glb_s_String1 As String = ""
+    Dim glb_Char_String As String = ""
+    Dim glb_Cleaned_String As String = ""
     Dim glb_tmpEnterSelection_Boolean As Boolean = True
     Dim glb_tmpEnterFocusNext_Boolean As Boolean = True
     Dim glb_SearchLeftOnly_Boolean As Boolean = True
@@ -114,18 +114,18 @@ Public Class WebTextBox
             Try
                 tmpStrFormat = Value
                 If tmpStrFormat = WebString.StringCase.Numeric Then
-                    glb_s_String1 = Me.Text
-                    For glb_i_Int16 = 1 To Len(glb_s_String1)
-                        glb_s_String = Mid(glb_s_String1, glb_i_Int16, 1)
-                        If glb_s_String <> "@" Then
-                            If Not IsNumeric(glb_s_String) And glb_s_String <> "-" And glb_s_String <> "+" And glb_s_String <> "(" And glb_s_String <> ")" And glb_s_String <> "," And glb_s_String <> "." Then
-                                glb_s_String1 = Replace(glb_s_String1, glb_s_String, "@", Compare:=CompareMethod.Text)
+                    glb_Cleaned_String = Me.Text
+                    For glb_i_Int16 = 1 To Len(glb_Cleaned_String)
+                        glb_Char_String = Mid(glb_Cleaned_String, glb_i_Int16, 1)
+                        If glb_Char_String <> "@" Then
+                            If Not IsNumeric(glb_Char_String) And glb_Char_String <> "-" And glb_Char_String <> "+" And glb_Char_String <> "(" And glb_Char_String <> ")" And glb_Char_String <> "," And glb_Char_String <> "." Then
+                                glb_Cleaned_String = Replace(glb_Cleaned_String, glb_Char_String, "@", Compare:=CompareMethod.Text)
                             End If
                         End If
                     Next
-                    Text = Replace(glb_s_String1, "@", "", Compare:=CompareMethod.Text)
-                    glb_s_String = ""
-                    glb_s_String1 = ""
+                    Text = Replace(glb_Cleaned_String, "@", "", Compare:=CompareMethod.Text)
+                    glb_Char_String = ""
+                    glb_Cleaned_String = ""
                 Else
                     Text = MyString.ConvertCase(Text, Value)
                 End If
@@ -193,18 +193,18 @@ Public Class WebTextBox
         Set(ByVal Value As Boolean)
             glb_isNumeric_Boolean = Value
             If glb_isNumeric_Boolean Then
-                glb_s_String1 = Me.Text
-                For glb_i_Int16 = 1 To Len(glb_s_String1)
-                    glb_s_String = Mid(glb_s_String1, glb_i_Int16, 1)
-                    If glb_s_String <> "@" Then
-                        If Not IsNumeric(glb_s_String) And glb_s_String <> "-" And glb_s_String <> "." Then
-                            glb_s_String1 = Replace(glb_s_String1, glb_s_String, "@", Compare:=CompareMethod.Text)
+                glb_Cleaned_String = Me.Text
+                For glb_i_Int16 = 1 To Len(glb_Cleaned_String)
+                    glb_Char_String = Mid(glb_Cleaned_String, glb_i_Int16, 1)
+                    If glb_Char_String <> "@" Then
+                        If Not IsNumeric(glb_Char_String) And glb_Char_String <> "-" And glb_Char_String <> "." Then
+                            glb_Cleaned_String = Replace(glb_Cleaned_String, glb_Char_String, "@", Compare:=CompareMethod.Text)
                         End If
                     End If
                 Next
-                Text = Replace(glb_s_String1, "@", "", Compare:=CompareMethod.Text)
-                glb_s_String = ""
-                glb_s_String1 = ""
+                Text = Replace(glb_Cleaned_String, "@", "", Compare:=CompareMethod.Text)
+                glb_Char_String = ""
+                glb_Cleaned_String = ""
                 If glb_AlignRightStrictly_Boolean Then TextAlign = HorizontalAlignment.Right
             End If
         End Set
@@ -511,9 +511,9 @@ Public Class WebTextBox
                     ' and DecimalPlace 2, a key at caret 3, just after the point, fails (3 >= 3),
                     ' but one at caret 2, before the point, is allowed. This branch also runs for "-".
                     If InStr(1, Text, ".", CompareMethod.Text) > 0 Then
-                        glb_X_Object = Split(Text, ".")
+                        glb_DecimalParts_Object = Split(Text, ".")
 
-                        If Len(glb_X_Object(1)) >= glb_Decimal_Int16 Then
+                        If Len(glb_DecimalParts_Object(1)) >= glb_Decimal_Int16 Then
                             If SelectionStart >= Len(Text) - glb_Decimal_Int16 Then e.Handled = True
                         End If
                     End If
@@ -594,23 +594,23 @@ Public Class WebTextBox
             End If
             Exit Sub
         End If
-        ' Operator keys pass the operator and the current text to frmCalculator.dispalyCal, and
+        ' Operator keys pass the operator and the current text to frmCalculator.displayCal, and
         ' the text is replaced with its result. This happens only for numeric input whose value is
         ' non-zero.
         If glb_isNumeric_Boolean Then
             If Val("" & Text) <> 0 Then
                 If e.KeyCode = System.Windows.Forms.Keys.Subtract Or e.KeyCode = System.Windows.Forms.Keys.OemMinus Then
-                    Text = frmCalculator.dispalyCal("-", Text, False)
+                    Text = frmCalculator.displayCal("-", Text, False)
                     e.Handled = True
 
                 ElseIf e.KeyCode = System.Windows.Forms.Keys.Add Or e.KeyCode = System.Windows.Forms.Keys.Oemplus Then
-                    Text = frmCalculator.dispalyCal("+", Text, False)
+                    Text = frmCalculator.displayCal("+", Text, False)
                     e.Handled = True
                 ElseIf e.KeyCode = System.Windows.Forms.Keys.Multiply Then
-                    Text = frmCalculator.dispalyCal("*", Text, False)
+                    Text = frmCalculator.displayCal("*", Text, False)
                     e.Handled = True
                 ElseIf e.KeyCode = System.Windows.Forms.Keys.Divide Or e.KeyCode = System.Windows.Forms.Keys.OemQuestion Then
-                    Text = frmCalculator.dispalyCal("/", Text, False)
+                    Text = frmCalculator.displayCal("/", Text, False)
                     e.Handled = True
                 End If
             End If

@@ -9,7 +9,7 @@ Public Class frmCalculator
     ''' Shows the calculator modally for Value Operation and returns the result as text, or Value
     ''' itself when it is closed with Escape.
     ''' </summary>
-    Public Shared Function dispalyCal(ByVal Operation As String, ByVal Value As String, ByVal ShowInTaskbar As Boolean) As String
+    Public Shared Function displayCal(ByVal Operation As String, ByVal Value As String, ByVal ShowInTaskbar As Boolean) As String
         Dim frmCal As New frmCalculator
         frmCal.ShowInTaskbar = ShowInTaskbar
         frmCal.lbl_Value.Text = Value & " " & Operation
