@@ -44,8 +44,8 @@ Public Class WebTextBox
     ''' TextChanged uses it to hold the caret position.
     ''' </summary>
     Dim glb_i_Int16 As Int16 = 0
-    Dim glb_Max_Double As Double = CDbl(999999999999)
-    Dim glb_Min_Double As Double = CDbl(-999999999999)
+    Dim glb_Max_Double As Double = 999999999999
+    Dim glb_Min_Double As Double = -999999999999
 
     Dim glb_Decimal_Int16 As Int16 = 2
 
@@ -80,15 +80,12 @@ Public Class WebTextBox
 
     Dim tmpStrFormat As WebString.StringCase = WebString.StringCase.Normal
     ''' <summary>
-    ''' WParam is compared with 9, the Tab key code, for every message routed here. When DisableTab
+    ''' WParam is compared with the Tab key code for every message routed here. When DisableTab
     ''' is on, the method returns False without calling the base class, so the base class does not
     ''' get to use Tab for focus navigation.
     ''' </summary>
     Public Overrides Function PreProcessMessage(ByRef msg As System.Windows.Forms.Message) As Boolean
-        Dim tmpInt32 As Int32
-        tmpInt32 = msg.WParam.ToInt32
-
-        If tmpInt32 = 9 And glb_DisableTab_Boolean Then
+        If msg.WParam.ToInt32 = Keys.Tab And glb_DisableTab_Boolean Then
 
             PreProcessMessage = False
         Else
@@ -386,7 +383,7 @@ Public Class WebTextBox
 
     Private Sub WebTextBox_TextAlignChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.TextAlignChanged
 
-        If glb_isNumeric_Boolean And glb_isNumeric_Boolean And glb_AlignRightStrictly_Boolean Then TextAlign = HorizontalAlignment.Right
+        If glb_isNumeric_Boolean And glb_AlignRightStrictly_Boolean Then TextAlign = HorizontalAlignment.Right
 
     End Sub
 
@@ -417,7 +414,6 @@ Public Class WebTextBox
         End If
     End Sub
     Private Sub WebTextBox_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles MyBase.KeyPress
-        Dim tmpInt32 As Int32
         ' Incremental search runs only when both focus-moving options are off and a list is
         ' attached, which is the state ConnectList leaves behind.
         If Not glb_tmpEnterFocusNext_Boolean And Not glb_tmpLeftRightFocusNext_Boolean And Not ListView Is Nothing Then
@@ -432,10 +428,9 @@ Public Class WebTextBox
                     End If
                 End If
             Else
-                tmpInt32 = Asc(e.KeyChar)
-                ' For a backspace (character 8), the list is searched for the text minus its last
+                ' For a backspace, the list is searched for the text minus its last
                 ' character, and the key itself is still let through.
-                If tmpInt32 = 8 Then
+                If e.KeyChar = Microsoft.VisualBasic.vbBack Then
                     If Len(Text) > 1 Then
                         NameExistsInList(Microsoft.VisualBasic.Left(Text, Len(Text) - 1), glb_SearchColumnIndex_Integer)
                     End If
@@ -448,7 +443,7 @@ Public Class WebTextBox
                     If NameExistsInList(Text & e.KeyChar, glb_SearchColumnIndex_Integer) Then
                         e.Handled = False
                     Else
-                        If tmpInt32 <> 8 Then
+                        If e.KeyChar <> Microsoft.VisualBasic.vbBack Then
 
                             NameExistsInList(Text, glb_SearchColumnIndex_Integer)
 
