@@ -296,12 +296,11 @@ Public Class ClsMain
     Public Shared Function GetShortPathName(strPath As String, _
             Optional enumDirectoryPathLength As DirectoryPathLength = _
                       ClsMain.DirectoryPathLength.WindowsXP) As String
-        Dim intResult As Integer
         Dim objStrBuilderShortPathName As System.Text.StringBuilder _
             = New System.Text.StringBuilder(enumDirectoryPathLength)
 
 
-        intResult = GetShortPathName(strPath, _
+        GetShortPathName(strPath, _
             objStrBuilderShortPathName, enumDirectoryPathLength)
 
         Return objStrBuilderShortPathName.ToString
@@ -315,12 +314,11 @@ Public Class ClsMain
     Public Shared Function GetLongPathName(strPath As String, _
         Optional enumDirectoryPathLength As DirectoryPathLength = _
                   ClsMain.DirectoryPathLength.WindowsXP) As String
-        Dim intResult, intLenFile As Integer
         Dim objStrBuilderLongPathName As System.Text.StringBuilder _
             = New System.Text.StringBuilder(enumDirectoryPathLength)
 
 
-        intResult = GetLongPathName(strPath, _
+        GetLongPathName(strPath, _
             objStrBuilderLongPathName, enumDirectoryPathLength)
 
         Return objStrBuilderLongPathName.ToString

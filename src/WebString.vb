@@ -10,7 +10,6 @@ Imports System.Runtime.CompilerServices
 ''' and skips any conversion when it is true.
 ''' </summary>
 Public Class WebString
-    Inherits Object
 
 #Region " WebString Variables "
 

@@ -169,11 +169,11 @@ Module mdl_Registration
         Return getalpha
     End Function
     ''' <summary>
-    ''' Key code 20 is Caps Lock; GetKeyState sets the low bit when toggled on and the high bit, a
-    ''' negative value here, while held down.
+    ''' GetKeyState sets the low bit when the key is toggled on and the high bit, a negative value
+    ''' here, while it is held down.
     ''' </summary>
     Public Function CapsLockOn() As Boolean
-        Dim stateOfKey As Integer = GetKeyState(20)
+        Dim stateOfKey As Integer = GetKeyState(Keys.CapsLock)
         Return (stateOfKey = 1 Or stateOfKey = -127 Or stateOfKey = -128)
     End Function
 End Module
