@@ -103,9 +103,7 @@ Public Class ClsMain
     ''' returns Nothing.
     ''' </summary>
     Public Function OS_Version() As String
-        Dim os = System.Environment.OSVersion
-
-        With os
+        With System.Environment.OSVersion
             ' Get the operating system platform entered into the call to 
             ' the application.
             Select Case .Platform

@@ -18,8 +18,7 @@ Module mdl_Registration
                 If Environment.OSVersion.Version.Minor = 0 Then
                     str = "Windows 95"
                 ElseIf Environment.OSVersion.Version.Minor = 10 Then
-                    Dim i As Integer = Environment.OSVersion.Version.Revision
-                    If i.ToString() = "2222A" Then
+                    If Environment.OSVersion.Version.Revision.ToString() = "2222A" Then
                         str = "Windows 98 Second Edition"
                     Else
                         str = "Windows 98"
